@@ -88,6 +88,7 @@ Public Class frmDPX2YUV
             Try
                 If .ShowDialog() = DialogResult.OK Then
                     FileName = .FileNames
+                    lstIFiles.Sorted = True
                     'loop through the selected list and add to List Files
                     For i = 0 To UBound(FileName)
                         ' FindString matches items that begin with this path, so a file already in
@@ -119,10 +120,10 @@ Public Class frmDPX2YUV
     Private Sub btnSub_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSub.Click, mnuRemove.Click
         'Remove all items selected in the listbox
         If lstIFiles.SelectedIndices.Count > 0 Then
-            ' Always removes the first selected index, because each removal shifts later items and
-            ' updates SelectedIndices.
+            ' Always removes the last selected index, so the removal shifts no item that is still
+            ' selected (Mono's ListBox does not shift the selection along).
             Do While lstIFiles.SelectedIndices.Count > 0
-                lstIFiles.Items.RemoveAt(lstIFiles.SelectedIndices(0))
+                lstIFiles.Items.RemoveAt(lstIFiles.SelectedIndices(lstIFiles.SelectedIndices.Count - 1))
             Loop
         End If
     End Sub
@@ -155,6 +156,8 @@ Public Class frmDPX2YUV
             End If
 
             'Loop through all selected items and move them up one position
+            ' Sorting is off while items move, else Mono's ListBox sorts them back at once.
+            lstIFiles.Sorted = False
             n1 = 0
             ' Groups adjacent selected indices into runs CurIndex..CurEndIndex. Each run moves up
             ' one place as a block, and the item above it goes to the run's last slot. Example:
@@ -181,6 +184,7 @@ Public Class frmDPX2YUV
                     lstIFiles.SetSelected(n - 1, True)
                 Next
                 lstIFiles.Items(CurEndIndex) = bIndex
+                lstIFiles.SetSelected(CurEndIndex, False)
             Loop
         End If
     End Sub
@@ -206,7 +210,7 @@ Public Class frmDPX2YUV
         If e.KeyCode = Keys.Delete Then
             If lstIFiles.SelectedIndices.Count > 0 Then
                 Do While lstIFiles.SelectedIndices.Count > 0
-                    lstIFiles.Items.RemoveAt(lstIFiles.SelectedIndices(0))
+                    lstIFiles.Items.RemoveAt(lstIFiles.SelectedIndices(lstIFiles.SelectedIndices.Count - 1))
                 Loop
             End If
         End If
@@ -233,6 +237,7 @@ Public Class frmDPX2YUV
             End If
 
             'Loop through all selected items and move them down one position
+            lstIFiles.Sorted = False
             n1 = 0
             ' Mirror of btnUp_Click. Each run moves down one place, the item below it goes to
             ' CurIndex, and that slot is deselected.
@@ -460,21 +465,7 @@ Public Class frmDPX2YUV
                 ' Lets a Cancel click be handled between frames; without this, cancel could not be
                 ' set during the loop.
                 Application.DoEvents()
-                If Not cancel Then
-                    Try
-                        ret = convert(Trim(file), Trim(txtOutput.Text), multi, cheight, cwidth, format, x1, y1)
-                    Catch excep As Exception
-
-                        Reset()
-                        MsgBox("ERROR 000: Unexpected ERROR" & vbCrLf & "Please make sure the program and all its components are installed properly" & vbCrLf & "Please check input parameters.", MsgBoxStyle.Critical, "DPX2YUV")
-                        ' The partial-file notice is only shown if at least one frame was
-                        ' processed before the failure.
-                        If x <> 0 Then
-                            MsgBox("File conversion aborted. Incomplete output file with frame resolution " & x1 & "X" & y1 & " is saved at " & vbCr & vbLf & txtOutput.Text, MsgBoxStyle.Exclamation, "DPX2YUV")
-                        End If
-                        Exit Sub
-                    End Try
-                Else
+                If cancel Then
                     If MsgBox("Do you really want to abort the conversion?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "DPX2YUV") = MsgBoxResult.Yes Then
                         Reset()
                         MsgBox("File conversion aborted. Incomplete output file with frame resolution " & x1 & "X" & y1 & " is saved at " & vbCr & vbLf & txtOutput.Text, MsgBoxStyle.Exclamation, "DPX2YUV")
@@ -485,6 +476,19 @@ Public Class frmDPX2YUV
                         cancel = False
                     End If
                 End If
+                Try
+                    ret = convert(Trim(file), Trim(txtOutput.Text), multi, cheight, cwidth, format, x1, y1)
+                Catch excep As Exception
+
+                    Reset()
+                    MsgBox("ERROR 000: Unexpected ERROR" & vbCrLf & "Please make sure the program and all its components are installed properly" & vbCrLf & "Please check input parameters.", MsgBoxStyle.Critical, "DPX2YUV")
+                    ' The partial-file notice is only shown if at least one frame was
+                    ' processed before the failure.
+                    If x <> 0 Then
+                        MsgBox("File conversion aborted. Incomplete output file with frame resolution " & x1 & "X" & y1 & " is saved at " & vbCr & vbLf & txtOutput.Text, MsgBoxStyle.Exclamation, "DPX2YUV")
+                    End If
+                    Exit Sub
+                End Try
                 ' CheckError returns True for every code except 3. In that case it has already
                 ' called Reset, so the loop just exits.
                 If CheckError(file, ret) Then
@@ -548,8 +552,9 @@ Public Class frmDPX2YUV
             .ShowNewFolderButton = True
             .RootFolder = Environment.SpecialFolder.MyComputer
             If dirBrowse.ShowDialog() = DialogResult.OK Then
-                ' Files are used in the order GetFiles returns them; nothing here sorts them.
+                ' Files are used in name order, whatever order GetFiles returns them in.
                 files = System.IO.Directory.GetFiles(dirBrowse.SelectedPath, "*.dpx")
+                Array.Sort(files)
                 If files.Length > 0 Then
                     txtDirectory.Text = dirBrowse.SelectedPath
                     Panel1.Text = Str(UBound(files, 1) + 1) & " DPX frames selected for processing."
