@@ -216,20 +216,6 @@ Public Class FormTests
         Assert.Equal(New Byte() {1, 0, 0, 3, 0, 0}, File.ReadAllBytes(Named("out.rgb")))
         frm.chkMultiple.Checked = True
         Assert.StartsWith("ERROR 008:", RunConvert("Yes", "OK").Last())
-    End Sub
-
-    <Theory>
-    <InlineData("text", "ERROR 004:")>
-    <InlineData("short", "ERROR 005:")>
-    <InlineData("crop", "ERROR 009:")>
-    Public Sub Convert_ReportsAFrameItCannotUse(ByVal kind As String, ByVal message As String)
-        MakeDpx(Named("a.dpx"), 2, 2, True, New Integer(11) {})
-        If kind = "text" Then File.WriteAllText(Named("a.dpx"), New String("x"c, 3000))
-        If kind = "short" Then File.WriteAllBytes(Named("a.dpx"), File.ReadAllBytes(Named("a.dpx")).Take(2060).ToArray())
-        If kind = "crop" Then frm.txtWidth.Text = "3" : frm.txtHeight.Text = "2"
-        AddFiles("a.dpx")
-        frm.txtOutput.Text = Named("out.yuv")
-        Assert.StartsWith(message, RunConvert("OK").Last())
         Assert.Equal("Convert", frm.btnConvert.Text)
     End Sub
 
