@@ -15,7 +15,7 @@ Module modConvert
         Dim W As Long, H As Long
         Dim left As Long, top As Long
         Dim x As Integer, y As Integer
-        Dim i As Integer, n As Integer
+        Dim i As Integer, n As Integer, p As Integer
         Dim word As Long
         Dim r As Double, g As Double, b As Double
         Dim Yp() As Byte, Up() As Byte, Vp() As Byte
@@ -127,8 +127,9 @@ Module modConvert
                     cnt = 0
                     For i = 0 To 3
                         If 2 * x + (i And 1) < width And 2 * y + (i >> 1) < height Then
-                            su = su + Up((2 * y + (i >> 1)) * width + 2 * x + (i And 1))
-                            sv = sv + Vp((2 * y + (i >> 1)) * width + 2 * x + (i And 1))
+                            p = (2 * y + (i >> 1)) * width + 2 * x + (i And 1)
+                            su = su + Up(p)
+                            sv = sv + Vp(p)
                             cnt = cnt + 1
                         End If
                     Next
