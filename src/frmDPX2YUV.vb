@@ -94,7 +94,7 @@ Public Class frmDPX2YUV
                         ' FindString matches items that begin with this path, so a file already in
                         ' the list is skipped silently.
                         If lstIFiles.FindString(FileName(i)) = ListBox.NoMatches Then
-                            If Mid(FileName(i), InStrRev(FileName(i), ".") + 1) = "dpx" Then
+                            If LCase(Mid(FileName(i), InStrRev(FileName(i), ".") + 1)) = "dpx" Then
                                 ' lstIFiles is Sorted, so files appear in sorted order, not in the
                                 ' order they were picked.
                                 lstIFiles.Items.Add(FileName(i))
@@ -269,15 +269,17 @@ Public Class frmDPX2YUV
 
 #Region " KeyPressed for Text Boxes "
     Private Sub txtWidth_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtWidth.KeyDown
-        ' Key codes 48-57 are the top-row digits and 96-105 the numeric keypad digits. Any other
-        ' key marks the next text change for undo.
-        If (e.KeyCode >= 48 And e.KeyCode <= 57) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyCode >= 96 And e.KeyCode <= 105) Then
+        ' Key data 48-57 are the top-row digits and 96-105 the numeric keypad digits, with no Shift,
+        ' Ctrl or Alt held. Any other key marks the next text change for undo; these keys clear the mark.
+        If (e.KeyData >= 48 And e.KeyData <= 57) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyData >= 96 And e.KeyData <= 105) Then
+            tText = False
         Else
             tText = True
         End If
     End Sub
     Private Sub txtHeight_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHeight.KeyDown
-        If (e.KeyCode >= 48 And e.KeyCode <= 57) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyCode >= 96 And e.KeyCode <= 105) Then
+        If (e.KeyData >= 48 And e.KeyData <= 57) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyData >= 96 And e.KeyData <= 105) Then
+            tText = False
         Else
             tText = True
         End If
@@ -454,12 +456,13 @@ Public Class frmDPX2YUV
                     file = files(x)
                 Else
                     ' Pads the frame number with leading zeros back to the first file's digit
-                    ' count. With sNumber 7, sLen 4 and x 3 it yields "0010".
+                    ' count. With sNumber 7, sLen 4 and x 3 it yields "0010". The first file's
+                    ' extension is kept as it is written.
                     Num = Trim(Str(x + sNumber))
                     For y = 1 To (sLen - Len(Num))
                         Num = 0 & Num
                     Next
-                    file = sFile & Num & ".dpx"
+                    file = sFile & Num & Mid(txtStart.Text, InStrRev(txtStart.Text, "."))
                 End If
                 StatusBar.Panels.Item(0).Text = "Converting " & file & " ..."
                 ' Lets a Cancel click be handled between frames; without this, cancel could not be
@@ -517,7 +520,7 @@ Public Class frmDPX2YUV
             If .ShowDialog() = DialogResult.OK Then
                 i = InStrRev(.FileName, ".")
                 c = False
-                If Mid(.FileName, i + 1) = "dpx" Then
+                If LCase(Mid(.FileName, i + 1)) = "dpx" Then
                     txtStart.Text = .FileName
                     ' Walks left from the dot while the characters are digits. For "take_0042.dpx"
                     ' this gives sNumber 42, sLen 4, and sFile ending in "take_".
@@ -529,7 +532,7 @@ Public Class frmDPX2YUV
                         Else
                             ' sLen keeps the original zero padding, which the integer sNumber
                             ' loses.
-                            sNumber = Trim(Num)
+                            sNumber = Val(Trim(Num))
                             sLen = Len(Trim(Num))
                             c = True
                         End If
@@ -584,7 +587,7 @@ Public Class frmDPX2YUV
                 If .ShowDialog() = DialogResult.OK Then
                     i = InStrRev(.FileName, ".")
                     c = False
-                    If Mid(.FileName, i + 1) = "dpx" Then
+                    If LCase(Mid(.FileName, i + 1)) = "dpx" Then
                         txtEnd.Text = .FileName
                         Do While c = False
                             char1 = Asc(Mid(.FileName, i - 1, 1))
@@ -592,7 +595,7 @@ Public Class frmDPX2YUV
                                 Num = Chr(char1) & Trim(Num)
                                 i = i - 1
                             Else
-                                eNumber = Trim(Num)
+                                eNumber = Val(Trim(Num))
                                 eLen = Len(Trim(Num))
                                 c = True
                             End If

@@ -58,13 +58,13 @@ Public Class FormTests
 
     <Fact>
     Public Sub AddFiles_ListsDpxFilesSortedOnceEach()
-        Frames("b.dpx", "a.dpx")
+        Frames("b.dpx", "a.dpx", "c.DPX")
         File.WriteAllText(Named("notes.txt"), "text")
-        AddFiles("b.dpx", "a.dpx")
+        AddFiles("b.dpx", "a.dpx", "c.DPX")
         Dim shown = AddFiles("a.dpx", "notes.txt")
-        Assert.Equal({"a.dpx", "b.dpx"}, Items())
+        Assert.Equal({"a.dpx", "b.dpx", "c.DPX"}, Items())
         Assert.Equal("Invalid files found. Only DPX files with (*.dpx) extension can be added", shown.Last())
-        Assert.Equal(" 2 DPX frames selected for processing.", frm.Panel1.Text)
+        Assert.Equal(" 3 DPX frames selected for processing.", frm.Panel1.Text)
     End Sub
 
     <Fact>
@@ -135,10 +135,12 @@ Public Class FormTests
 
     <Fact>
     Public Sub NumberedRange_ChecksTheLastFileAndConvertsTheRangeInOrder()
-        Frames("take_0010.dpx", "take_0011.dpx", "take_0012.dpx", "take_0013.dpx", "take_0014.dpx", "take_0015.dpx", "take_0009.dpx", "take_015.dpx", "shot_0015.dpx")
+        Frames("take_0010.DPX", "take_0011.DPX", "take_0012.DPX", "take_0013.DPX", "take_0014.DPX", "take_0015.DPX", "take_0009.dpx", "take_015.dpx", "shot_0015.dpx", "take.dpx")
         frm.TabInputSel.SelectedIndex = 2
         Assert.Equal({"Please specify the starting filename"}, Answering(Sub() frm.btnEnd.PerformClick(), "OK"))
-        Answering(Sub() frm.btnStart.PerformClick(), "Open|take_0010.dpx")
+        Answering(Sub() frm.btnStart.PerformClick(), "Open|take.dpx")
+        Assert.Equal(Named("take.dpx"), frm.txtStart.Text)
+        Answering(Sub() frm.btnStart.PerformClick(), "Open|take_0010.DPX")
         Dim shown As New List(Of String)
         For Each last In {"shot_0015.dpx", "take_0009.dpx", "take_015.dpx"}
             shown.Add(Answering(Sub() frm.btnEnd.PerformClick(), "Open|" & last, "OK").Last())
@@ -147,15 +149,15 @@ Public Class FormTests
         Assert.Equal({"There is a mismatch in the First and the Last file name. Cannot continue",
                       "The frame number of Last file is less then frame number of First file.",
                       "The number of digits in the First and Last frame number must be same"}, shown)
-        Answering(Sub() frm.btnEnd.PerformClick(), "Open|take_0015.dpx")
+        Answering(Sub() frm.btnEnd.PerformClick(), "Open|take_0015.DPX")
         Assert.Equal(" 6 DPX frames selected for processing.", frm.Panel1.Text)
 
         frm.cmbFormat.SelectedIndex = 2
         frm.txtOutput.Text = Named("out.rgb")
         RunConvert("OK")
         Assert.Equal(New Byte() {1, 0, 0, 2, 0, 0, 3, 0, 0, 4, 0, 0, 5, 0, 0, 6, 0, 0}, File.ReadAllBytes(Named("out.rgb")))
-        File.Delete(Named("take_0012.dpx"))
-        Assert.Equal("ERROR 001: Conversion aborted. " & Named("take_0012.dpx") & " could not be found", RunConvert("Yes", "OK").Last())
+        File.Delete(Named("take_0012.DPX"))
+        Assert.Equal("ERROR 001: Conversion aborted. " & Named("take_0012.DPX") & " could not be found", RunConvert("Yes", "OK").Last())
     End Sub
 
     <Fact>
@@ -163,7 +165,10 @@ Public Class FormTests
         Press(frm.txtWidth, Keys.D1, "1")
         Press(frm.txtWidth, Keys.NumPad2, "2")
         Press(frm.txtWidth, Keys.A, "a")
+        Press(frm.txtWidth, Keys.ShiftKey Or Keys.Shift)
+        Press(frm.txtWidth, Keys.D5 Or Keys.Shift, "%")
         Assert.Equal("12", frm.txtWidth.Text)
+        Press(frm.txtWidth, Keys.Left)
         Assert.False(frm.radCrop.Enabled)
         Press(frm.txtHeight, Keys.D7, "7")
         Assert.True(frm.radCrop.Enabled And frm.radRSize.Enabled)
