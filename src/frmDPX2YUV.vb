@@ -269,16 +269,16 @@ Public Class frmDPX2YUV
 
 #Region " KeyPressed for Text Boxes "
     Private Sub txtWidth_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtWidth.KeyDown
-        ' Key data 48-57 are the top-row digits and 96-105 the numeric keypad digits, with no Shift,
-        ' Ctrl or Alt held. Any other key marks the next text change for undo; these keys clear the mark.
-        If (e.KeyData >= 48 And e.KeyData <= 57) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyData >= 96 And e.KeyData <= 105) Then
+        ' Key data D0-D9 are the top-row digits and NumPad0-NumPad9 the numeric keypad digits, with no
+        ' Shift, Ctrl or Alt held. Any other key marks the next text change for undo; these keys clear the mark.
+        If (e.KeyData >= Keys.D0 And e.KeyData <= Keys.D9) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyData >= Keys.NumPad0 And e.KeyData <= Keys.NumPad9) Then
             tText = False
         Else
             tText = True
         End If
     End Sub
     Private Sub txtHeight_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtHeight.KeyDown
-        If (e.KeyData >= 48 And e.KeyData <= 57) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyData >= 96 And e.KeyData <= 105) Then
+        If (e.KeyData >= Keys.D0 And e.KeyData <= Keys.D9) Or e.KeyCode = Keys.Back Or e.KeyCode = Keys.Enter Or e.KeyCode = Keys.Delete Or (e.KeyData >= Keys.NumPad0 And e.KeyData <= Keys.NumPad9) Then
             tText = False
         Else
             tText = True
