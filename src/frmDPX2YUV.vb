@@ -11,12 +11,12 @@ Public Class frmDPX2YUV
     End Sub
 
 #Region " Global variables "
+    Dim oFile As String
+    Dim ctrl As Boolean
     ''' <summary>
     ''' Set by the KeyDown handlers when a non-digit key is pressed; the next TextChanged reads and
     ''' clears it to undo that keystroke.
     ''' </summary>
-    Dim oFile As String
-    Dim ctrl As Boolean
     Dim tText As Boolean
     ''' <summary>
     ''' Last accepted contents of txtWidth and txtHeight, restored when tText is set.
