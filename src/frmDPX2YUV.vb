@@ -78,7 +78,6 @@ Public Class frmDPX2YUV
         Dim FileName() As String
         Dim i As Integer
         Dim NonDPX As Boolean
-        Dim e1 As InvalidOperationException
 
         'Set property for file dialog
         With ofgAdd
@@ -109,7 +108,7 @@ Public Class frmDPX2YUV
                         MsgBox("Invalid files found. Only DPX files with (*.dpx) extension can be added", MsgBoxStyle.Information, "DPX2YUV")
                     End If
                 End If
-            Catch e1
+            Catch e1 As InvalidOperationException
                 MsgBox("Too many number of files were selected.Please use the 'Select Input Directory' option to process large volume of files", MsgBoxStyle.Exclamation, "DPX2YUV")
             End Try
         End With
@@ -193,13 +192,11 @@ Public Class frmDPX2YUV
 #Region " Browse Button click "
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         'Save file dialog for Output file
-        Dim sfdYUV As SaveFileDialog
-        sfdYUV = sfdOutput
-        With sfdYUV
+        With sfdOutput
             .Filter = "YUV Files (*.yuv)|*.yuv|RGB files (*.rgb)|*.rgb"
         End With
-        If sfdYUV.ShowDialog() = DialogResult.OK Then
-            txtOutput.Text = sfdYUV.FileName
+        If sfdOutput.ShowDialog() = DialogResult.OK Then
+            txtOutput.Text = sfdOutput.FileName
         End If
     End Sub
 #End Region
@@ -549,17 +546,15 @@ Public Class frmDPX2YUV
 #Region " Directory Selection "
     Private Sub btnDirectory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDirectory.Click
         'Show folder browser dialog
-        Dim dirBrowse As FolderBrowserDialog
-        dirBrowse = dirBrowserDialog
-        With dirBrowse
+        With dirBrowserDialog
             .ShowNewFolderButton = True
             .RootFolder = Environment.SpecialFolder.MyComputer
-            If dirBrowse.ShowDialog() = DialogResult.OK Then
+            If dirBrowserDialog.ShowDialog() = DialogResult.OK Then
                 ' Files are used in name order, whatever order GetFiles returns them in.
-                files = System.IO.Directory.GetFiles(dirBrowse.SelectedPath, "*.dpx")
+                files = System.IO.Directory.GetFiles(dirBrowserDialog.SelectedPath, "*.dpx")
                 Array.Sort(files)
                 If files.Length > 0 Then
-                    txtDirectory.Text = dirBrowse.SelectedPath
+                    txtDirectory.Text = dirBrowserDialog.SelectedPath
                     Panel1.Text = Str(UBound(files, 1) + 1) & " DPX frames selected for processing."
                 Else
                     MsgBox("There were no DPX files in the directory selected", MsgBoxStyle.Information, "DPX2YUV")
@@ -645,7 +640,7 @@ Public Class frmDPX2YUV
 
 #Region " Check file conversion error "
     ''' <summary>
-    ''' Return code 3 returns False (0) without any message, so conversion continues. Any other
+    ''' Return code 3 returns False without any message, so conversion continues. Any other
     ''' value, including ones not listed, stops the run.
     ''' </summary>
     Private Function CheckError(ByVal fName As String, ByVal value As Integer) As Boolean
@@ -658,7 +653,7 @@ Public Class frmDPX2YUV
 
                 'DPX Header Evaluation error
             Case 3
-                Return 0
+                Return False
             Case 4
                 MsgBox("ERROR 004: Conversion aborted. Improper/Unsupported DPX file format. Please check file " & vbCrLf & fName, MsgBoxStyle.Critical, "DPX2YUV")
             Case 5
