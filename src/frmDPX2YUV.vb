@@ -143,7 +143,7 @@ Public Class frmDPX2YUV
             Dim CurIndex As Integer
             Dim CurEndIndex As Integer
             Dim n1 As Long
-            Dim bIndex As String
+            Dim displacedItem As String
             Dim nSel As Long
 
             nSel = lstIFiles.SelectedIndices.Count
@@ -177,12 +177,12 @@ Public Class frmDPX2YUV
                 End If
                 n1 = n1 + 1
 
-                bIndex = lstIFiles.Items(CurIndex - 1)
+                displacedItem = lstIFiles.Items(CurIndex - 1)
                 For n = CurIndex To CurEndIndex
                     lstIFiles.Items(n - 1) = lstIFiles.Items(n)
                     lstIFiles.SetSelected(n - 1, True)
                 Next
-                lstIFiles.Items(CurEndIndex) = bIndex
+                lstIFiles.Items(CurEndIndex) = displacedItem
                 lstIFiles.SetSelected(CurEndIndex, False)
             Loop
         End If
@@ -222,7 +222,7 @@ Public Class frmDPX2YUV
             Dim CurIndex As Integer
             Dim CurEndIndex As Integer
             Dim n1 As Long
-            Dim bIndex As String
+            Dim displacedItem As String
             Dim nSel As Long
 
             nSel = lstIFiles.SelectedIndices.Count
@@ -252,12 +252,12 @@ Public Class frmDPX2YUV
                 End If
                 n1 = n1 + 1
 
-                bIndex = lstIFiles.Items(CurEndIndex + 1)
+                displacedItem = lstIFiles.Items(CurEndIndex + 1)
                 For n = CurEndIndex To CurIndex Step -1
                     lstIFiles.Items(n + 1) = lstIFiles.Items(n)
                     lstIFiles.SetSelected(n + 1, True)
                 Next
-                lstIFiles.Items(CurIndex) = bIndex
+                lstIFiles.Items(CurIndex) = displacedItem
                 lstIFiles.SetSelected(CurIndex, False)
             Loop
         End If
